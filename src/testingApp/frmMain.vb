@@ -41,5 +41,11 @@ Public Class frmMain
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
         ShowChildForm(GetType(frmProject), False)
     End Sub
+    Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem9.Click
+        Me.Close()
+    End Sub
+    Private Sub ToolStripMenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem10.Click
+        MessageBox.Show(My.Application.Info.Title & " " & My.Application.Info.Version.ToString(), "About")
+    End Sub
 End Class
 End Namespace
