@@ -34,16 +34,12 @@ namespace testingApp
 
         private static void WriteToFile(string pass, string data)
         {
-            try
+            // This constructor creates or truncates the file, so a set replaces the previous
+            // text; a file that can't be written throws to the caller.
+            using (StreamWriter sw = new StreamWriter(pass))
             {
-                // This constructor creates or truncates the file, so a set replaces the previous
-                // text.
-                using (StreamWriter sw = new StreamWriter(pass))
-                {
-                    sw.Write(data);
-                }
+                sw.Write(data);
             }
-            catch { }
         }
 
         public static string CreatorName
