@@ -15,28 +15,26 @@ namespace testingApp
         private static readonly string creatorFile = "creator.txt";
         private static readonly string infoFile = "info.txt";
 
-        private static string ReadFromFile(string pass)
+        private static string ReadFromFile(string path)
         {
-            string line = "";
+            string text = "";
             try
             {
-                using (StreamReader sr = new StreamReader(pass))
+                using (StreamReader sr = new StreamReader(path))
                 {
-                    string content = "";
-                    content = sr.ReadToEnd();
-                    line = content;
+                    text = sr.ReadToEnd();
                 }
             }
             catch { }
 
-            return line;
+            return text;
         }
 
-        private static void WriteToFile(string pass, string data)
+        private static void WriteToFile(string path, string data)
         {
             // This constructor creates or truncates the file, so a set replaces the previous
             // text; a file that can't be written throws to the caller.
-            using (StreamWriter sw = new StreamWriter(pass))
+            using (StreamWriter sw = new StreamWriter(path))
             {
                 sw.Write(data);
             }

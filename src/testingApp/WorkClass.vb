@@ -28,8 +28,8 @@ Namespace TestingApp
         Dim lnSleepLength As Integer = 0
         'setup a random sleep length
         Dim loRanNumGen As New Random
-        ' Upper bound is exclusive, so 10 to 199 ms; the 101 steps (0 To 100) take roughly 1 to 20
-        ' s.
+        ' Upper bound is exclusive, so 10 to 199 ms; the 101 steps (0 To 100) take roughly
+        ' 1 to 20 s.
         lnSleepLength = loRanNumGen.Next(10, 200)
         UpdateProjectWaitWindow("Performing Work # " & lnCount & " : Sleeping for " & lnSleepLength & " ms.")
         DoWork(lnSleepLength)
