@@ -1,6 +1,6 @@
 Imports TestingApp
 
-Public Class JobTests
+Public Class FeatureTests
     <Fact>
     Public Sub PerformWorkShowsEachStepInTheWaitWindowThenHidesIt()
         Dim loTexts As New Collections.Concurrent.ConcurrentQueue(Of String)
